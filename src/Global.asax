@@ -1,0 +1,1 @@
+<%@ Application Inherits="Project05.Global" %>
