@@ -47,6 +47,7 @@ Public Class Denied
             Summary.Visible = False
 
         Else
+            Page.Validate()
             If (Page.IsValid = False) Then
                 Summary.Visible = True
             Else

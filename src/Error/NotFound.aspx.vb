@@ -55,6 +55,7 @@ Public Class NotFound
 
             Else
 
+                Page.Validate()
                 If Page.IsValid = False Then
                     Summary.Visible = True
                 Else

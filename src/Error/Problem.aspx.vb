@@ -56,6 +56,7 @@ Public Class Problem
 
             Else
 
+                Page.Validate()
                 If Page.IsValid = False Then
                     Summary.Visible = True
                 Else
