@@ -95,6 +95,7 @@ Public Class [Global]
         Application("AdministratorEMail") = appSettings("AdministratorEMail")
         Application("CustomerServiceEMail") = appSettings("CustomerServiceEMail")
         Application("SmtpHost") = appSettings("SmtpHost")
+        SmtpMail.SmtpServer = appSettings("SmtpHost")
         Application("ErrorManagerEventLog") = appSettings("ErrorManagerEventLog")
 
         Application.UnLock()
