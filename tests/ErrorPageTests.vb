@@ -44,9 +44,13 @@
         End Using
     End Sub
 
-    <Fact> Public Sub AnAddressWithALineBreakArrivesAsOneFromLine()
+    <Theory>
+    <InlineData("missing.aspx")>
+    <InlineData("Web.config")>
+    <InlineData("Default.aspx")>
+    Public Sub AnAddressWithALineBreakArrivesAsOneFromLine(ByVal requested As String)
         Using visitor As New HttpClient()
-            Dim page As HttpResponseMessage = Reach(visitor, "Web.config")
+            Dim page As HttpResponseMessage = Reach(visitor, requested)
             site.TakeMails()
             Site.PostBack(visitor, page, "SendButton", "Send", "EMailFrom", "visitor@example.com" & vbCrLf & "Bcc: spy@example.com", "EMailMessage", "The page went wrong.")
             Dim mail As String = Assert.Single(site.TakeMails())

@@ -77,8 +77,8 @@ Public Class NotFound
             Dim MyMailMessage As New System.Web.Mail.MailMessage
 
             MyMailMessage.To = CStr(Application("CustomerServiceEMail"))
-            MyMailMessage.From = EMailFrom.Text.Trim
-            MyMailMessage.Subject = EMailSubject.Text
+            MyMailMessage.From = EMailFrom.Text.Replace(vbCr, " ").Replace(vbLf, " ").Trim
+            MyMailMessage.Subject = EMailSubject.Text.Replace(vbCr, " ").Replace(vbLf, " ")
             MyMailMessage.BodyFormat = Web.Mail.MailFormat.Text
             MyMailMessage.Body = EMailMessage.Text
 
