@@ -161,7 +161,7 @@ Public Class [Global]
                             ' Check that the desired log source exists.
                             If Not EventLog.SourceExists(strLogSource) Then
                                 ' If not, create the event log source we will use to log error messages.
-                                EventLog.CreateEventSource(CStr(Application("ErrorManagerLogSource")), strEventLog)
+                                EventLog.CreateEventSource(strLogSource, strEventLog)
                             End If
 
                             ' Assign the source that we will use to write entries to the log.

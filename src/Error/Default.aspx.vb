@@ -66,7 +66,7 @@ Public Class Denied
         End If
 
         TheMessage = New MailMessage()
-        TheMessage.To = Application("CustomerServiceEMail")
+        TheMessage.To = EMail
         ' The From text is typed in and the subject carries the query string, so CR and LF become
         ' spaces to keep each header on one line.
         TheMessage.From = RemoveLineBreaks(EMailFrom.Text).Trim()

@@ -44,7 +44,7 @@ Public Class NotFound
         Else
 
             ' Set the Subject of the email to include the path that was not found.
-            EMailSubject.Text = "File Not Found Looking For """ & CStr(Request.QueryString("aspxerrorpath")) & """"
+            EMailSubject.Text = "File Not Found Looking For """ & Request.QueryString("aspxerrorpath") & """"
 
             If Page.IsPostBack = False Then
 
@@ -76,7 +76,7 @@ Public Class NotFound
 
             Dim MyMailMessage As New System.Web.Mail.MailMessage
 
-            MyMailMessage.To = CStr(Application("CustomerServiceEMail"))
+            MyMailMessage.To = strCustomerServiceEMail
             MyMailMessage.From = EMailFrom.Text.Replace(vbCr, " ").Replace(vbLf, " ").Trim
             MyMailMessage.Subject = EMailSubject.Text.Replace(vbCr, " ").Replace(vbLf, " ")
             MyMailMessage.BodyFormat = Web.Mail.MailFormat.Text

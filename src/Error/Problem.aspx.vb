@@ -45,7 +45,7 @@ Public Class Problem
         Else
 
             ' Set the Subject of the email to include the path that caused the error.
-            EMailSubject.Text = "Internal Server Error In """ & CStr(Request.QueryString("aspxerrorpath")) & """"
+            EMailSubject.Text = "Internal Server Error In """ & Request.QueryString("aspxerrorpath") & """"
 
             If Page.IsPostBack = False Then
 
@@ -77,7 +77,7 @@ Public Class Problem
 
             Dim MyMailMessage As New System.Web.Mail.MailMessage
 
-            MyMailMessage.To = CStr(Application("CustomerServiceEMail"))
+            MyMailMessage.To = strCustomerServiceEMail
             MyMailMessage.From = EMailFrom.Text.Replace(vbCr, " ").Replace(vbLf, " ").Trim
             MyMailMessage.Subject = EMailSubject.Text.Replace(vbCr, " ").Replace(vbLf, " ")
             MyMailMessage.BodyFormat = Web.Mail.MailFormat.Text
